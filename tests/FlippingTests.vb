@@ -62,9 +62,7 @@ Public Class FlippingTests
     <Fact>
     Public Sub StartShowsTheSettingsDisabledAndConnectEnabled()
         Assert.Equal("Picture Flip", form.Text)
-        For Each name As String In Settings
-            Assert.False(Ctl(name).Enabled, name)
-        Next
+        Assert.All(Settings, Sub(name) Assert.False(Ctl(name).Enabled, name))
         Assert.True(Ctl("connectBtn").Enabled)
     End Sub
 
