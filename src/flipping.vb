@@ -120,6 +120,7 @@ Public Class flipping
             frmData = api.GetFormat(hCam)
         Catch
             MsgBox("Cannot get the frame format from camera.")
+            Return
         End Try
 
         Dim frameRate As Single
@@ -128,6 +129,7 @@ Public Class flipping
             frameRate = api.GetFrameRate(hCam)
         Catch
             MsgBox("Cannot get the frame rate from the camera.")
+            Return
         End Try
 
 
@@ -141,12 +143,17 @@ Public Class flipping
         previewState = preview
 
         ' set structure
-        frmData.Width = Convert.ToInt32(widthTB.Text)
-        frmData.Height = Convert.ToInt32(heightTB.Text)
-        frmData.X = Convert.ToInt32(xOffsetTB.Text)
-        frmData.Y = Convert.ToInt32(yOffsetTB.Text)
-        expose = Convert.ToSingle(exposureTB.Text)
-        gain = Convert.ToSingle(gainTB.Text)
+        Try
+            frmData.Width = Convert.ToInt32(widthTB.Text)
+            frmData.Height = Convert.ToInt32(heightTB.Text)
+            frmData.X = Convert.ToInt32(xOffsetTB.Text)
+            frmData.Y = Convert.ToInt32(yOffsetTB.Text)
+            expose = Convert.ToSingle(exposureTB.Text)
+            gain = Convert.ToSingle(gainTB.Text)
+        Catch
+            MsgBox("Width, height, X, Y, exposure and gain must be numbers.")
+            Return
+        End Try
 
         ' turn off preview, set format & restart preview
         If preview Then

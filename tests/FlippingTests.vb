@@ -116,14 +116,17 @@ Public Class FlippingTests
     End Sub
 
     <Fact>
-    Public Sub UpdateWithAFormatTheCameraRefusesShowsItsErrorAndKeepsTheFormat()
+    Public Sub UpdateWithValuesThatCannotBeSetShowsWhyAndKeepsTheFormat()
         Ctl("connectBtn").PerformClick()
         Dim before As dll.LucamFrameFormat = api.GetFormat(Camera())
         Ctl("widthTB").Text = "2000"
 
         Ctl("UpdateBtn").PerformClick()
+        Dim refused As String = "Could not set format. Error:" & api.LastError(Camera())
+        Ctl("widthTB").Text = "abc"
+        Ctl("UpdateBtn").PerformClick()
 
-        Assert.Equal({"Could not set format. Error:" & api.LastError(Camera())}, messages)
+        Assert.Equal({refused, "Width, height, X, Y, exposure and gain must be numbers."}, messages)
         Assert.Equal(before, api.GetFormat(Camera()))
     End Sub
 
