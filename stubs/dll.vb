@@ -39,9 +39,6 @@ Public Class dll
         Public Format As New LucamFrameFormat With {.Width = SensorWidth, .Height = SensorHeight}
         Public FrameRate As Single = 15
         Public Properties As New Dictionary(Of LucamProperty, Single) From {{LucamProperty.EXPOSURE, 10}, {LucamProperty.GAIN, 1}}
-        Public Streaming As Boolean
-        Public Window As Integer
-        Public DisplaySize As Drawing.Size
     End Class
 
     Private Shared ReadOnly cameras As New Dictionary(Of IntPtr, Camera)
@@ -68,18 +65,13 @@ Public Class dll
     End Function
 
     Public Shared Function LucamStreamVideoControl(hCam As IntPtr, mode As LucamStreamMode, hWnd As Integer) As Boolean
-        Dim cam As Camera = Find(hCam)
-        If cam Is Nothing Then Return False
-        cam.Streaming = (mode = LucamStreamMode.START_DISPLAY)
-        cam.Window = hWnd
+        If Find(hCam) Is Nothing Then Return False
         Report(hCam, "stream " & mode.ToString & " window " & hWnd)
         Return True
     End Function
 
     Public Shared Function LucamAdjustDisplayWindow(hCam As IntPtr, title As String, x As Integer, y As Integer, width As Integer, height As Integer) As Boolean
-        Dim cam As Camera = Find(hCam)
-        If cam Is Nothing Then Return False
-        cam.DisplaySize = New Drawing.Size(width, height)
+        If Find(hCam) Is Nothing Then Return False
         Report(hCam, "display " & title & " at " & x & "," & y & " size " & width & "x" & height)
         Return True
     End Function
