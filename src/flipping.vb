@@ -161,7 +161,7 @@ Public Class flipping
         End If
         Dim success As Boolean = dll.LucamSetFormat(hCam, frmData, frameRate)
         If success = False Then
-            Dim errcode As Integer = CInt(dll.LucamGetLastErrorForCamera(hCam))
+            Dim errcode As Integer = dll.LucamGetLastErrorForCamera(hCam)
             MsgBox("Could not set format. Error:" & errcode.ToString)
         End If
         ' Restarting goes through previewBtn_Click, which calls this method again. That inner call
